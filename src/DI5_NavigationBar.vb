@@ -103,7 +103,7 @@ Partial Public Class DI5_NavigationBar
     Public Property diprop_SelectedItem() As String
         Get
             If cmbGoto.SelectedItem Is Nothing Then
-            ElseIf cmbGoto.SelectedItem = -1 Then
+            ElseIf cmbGoto.SelectedIndex = -1 Then
                 Return CStr(-1)
             Else
                 Return CType(cmbGoto.SelectedItem, ValueDescriptionPair).ItemData
