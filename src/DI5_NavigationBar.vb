@@ -323,10 +323,10 @@ Partial Public Class DI5_NavigationBar
         ' Left-to-right with 6-pixel gaps from 5, the last right edge is the width sum plus 29,
         ' inside the sum plus 34 panel width.
         cmdCancel.Left = 5
-        cmdPrevious.Left = cmdCancel.Left + cmdCancel.Width + 6
-        cmbGoto.Left = cmdPrevious.Left + cmdPrevious.Width + 6
-        cmdNext.Left = cmbGoto.Left + cmbGoto.Width + 6
-        cmdFinish.Left = cmdNext.Left + cmdNext.Width + 6
+        cmdPrevious.Left = cmdCancel.Left + cmdCancel.Width + SPACE_BETWEEN_CONTROLS
+        cmbGoto.Left = cmdPrevious.Left + cmdPrevious.Width + SPACE_BETWEEN_CONTROLS
+        cmdNext.Left = cmbGoto.Left + cmbGoto.Width + SPACE_BETWEEN_CONTROLS
+        cmdFinish.Left = cmdNext.Left + cmdNext.Width + SPACE_BETWEEN_CONTROLS
         Me.Refresh()
     End Sub
 
