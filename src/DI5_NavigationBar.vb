@@ -332,7 +332,6 @@ Partial Public Class DI5_NavigationBar
 
     Private Function GetButtonWidth(ByVal sText As String, ByVal bShowTextAsToolTip As Boolean) As Integer
         Dim iPixelSize As Integer
-        Dim iMinSize As Integer
         Dim oBitMap As New Bitmap(1, 1)
         Dim mGraph As Graphics = Graphics.FromImage(oBitMap)
         ' The Single width is rounded to Integer on assignment.
@@ -342,8 +341,7 @@ Partial Public Class DI5_NavigationBar
         mGraph.Dispose()
         mGraph = Nothing
         If bShowTextAsToolTip Then
-            iMinSize = miButtonWidthMin
-            Return iMinSize
+            Return miButtonWidthMin
         End If
         iPixelSize += 4
 
