@@ -333,13 +333,13 @@ Partial Public Class DI5_NavigationBar
     Private Function GetButtonWidth(ByVal sText As String, ByVal bShowTextAsToolTip As Boolean) As Integer
         Dim iPixelSize As Integer
         Dim oBitMap As New Bitmap(1, 1)
-        Dim mGraph As Graphics = Graphics.FromImage(oBitMap)
+        Dim oGraph As Graphics = Graphics.FromImage(oBitMap)
         ' The Single width is rounded to Integer on assignment.
-        iPixelSize = mGraph.MeasureString(sText, Me.Font).Width
+        iPixelSize = oGraph.MeasureString(sText, Me.Font).Width
         oBitMap.Dispose()
         oBitMap = Nothing
-        mGraph.Dispose()
-        mGraph = Nothing
+        oGraph.Dispose()
+        oGraph = Nothing
         If bShowTextAsToolTip Then
             Return miButtonWidthMin
         End If

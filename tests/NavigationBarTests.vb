@@ -19,8 +19,8 @@ Public Class NavigationBarTests
     End Sub
 
     Private Function MeasuredWidth(ByVal sText As String) As Integer
-        Using oBitMap As New Bitmap(1, 1), mGraph As Graphics = Graphics.FromImage(oBitMap)
-            Return CInt(mGraph.MeasureString(sText, Bar.Font).Width)
+        Using oBitMap As New Bitmap(1, 1), oGraph As Graphics = Graphics.FromImage(oBitMap)
+            Return CInt(oGraph.MeasureString(sText, Bar.Font).Width)
         End Using
     End Function
 
